@@ -13,7 +13,7 @@ Public Module GenerujDokumenty
                 ' and not marked finished.
                 Select Case pom_row_Email("JK_OPT_Email_TypDokumentu")
                     Case 1
-                        Wysylka_RALBEVEL(pom_row_Email, _tabela_Email_Szablony)
+                        Wysylka_HAMAG(pom_row_Email, _tabela_Email_Szablony)
                     Case 2
                         Wysylka_Serwis(pom_row_Email, _tabela_Email_Szablony)
                 End Select

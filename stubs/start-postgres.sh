@@ -1,0 +1,22 @@
+#!/usr/bin/env bash
+# Stand-in for the SQL Server that holds the Optima database: starts PostgreSQL on loopback and,
+# on the first start, creates the database "optima" with the CDN tables of stubs/optima.sql.
+# The port (5433) is the one of the default setting "Połączenie z bazą danych".
+set -euo pipefail
+here=$(cd "$(dirname "$0")" && pwd)
+bin=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -n 1)
+data=${JK_PGDATA:-/tmp/jk_opt_email_pg}
+port=${JK_PGPORT:-5433}
+as_pg() { if [ "$(id -u)" = 0 ]; then runuser -u postgres -- "$@"; else "$@"; fi; }
+if [ ! -s "$data/PG_VERSION" ]; then
+    mkdir -p "$data"
+    [ "$(id -u)" = 0 ] && chown postgres "$data"
+    as_pg "$bin/initdb" -D "$data" -U postgres --auth=trust -E UTF8 --locale=C.UTF-8 >/dev/null
+fi
+as_pg "$bin/pg_ctl" -D "$data" -l "$data/server.log" -w status >/dev/null 2>&1 ||
+    as_pg "$bin/pg_ctl" -D "$data" -l "$data/server.log" -w -o "-p $port -k /tmp -c listen_addresses=localhost" start >/dev/null
+if [ -z "$(psql -h localhost -p "$port" -U postgres -tAc "select 1 from pg_database where datname = 'optima'")" ]; then
+    psql -h localhost -p "$port" -U postgres -qc "create database optima"
+    psql -h localhost -p "$port" -U postgres -d optima -q -v ON_ERROR_STOP=1 -f "$here/optima.sql"
+fi
+echo "PostgreSQL on localhost:$port, database optima"
