@@ -1,0 +1,107 @@
+Imports System.IO
+Imports System.Reflection
+Imports JK_Bibliotekax_4.JK_Rejestry
+Imports MimeKit
+Imports netDumbster.smtp
+Imports Npgsql
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' What the tests share: the database of stubs/start-postgres.sh, an SMTP listener on localhost, the
+' settings as a user saves them in the settings window, and the user's answers to modal windows.
+Public Module Pomocnik
+    Public Const POLACZENIE As String = "Host=localhost;Port=5433;Database=optima;Username=postgres"
+    Public Const KONTO As String = "konto@localhost"
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "jk_opt_email_testy")
+    Public ReadOnly Poczta As SimpleSmtpServer = SimpleSmtpServer.Start(2525)
+
+    ' An empty database without the program's tables, no mail, and the settings that a user saved.
+    Public Sub Od_Nowa(Optional ByVal automat As String = "0")
+        Wykonaj("drop table if exists jk_opt_email, jk_opt_email_szablony; truncate cdn.tranag, cdn.kontrahenci, cdn.operatorzy, cdn.srszlecenia, cdn.dokrelacje, cdn.doknag, cdn.doknagpliki, cdn.danebinarne")
+        Poczta.ClearReceivedEmail()
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+        Directory.CreateDirectory(Folder)
+        For Each u As String() In {({"SMTP_Serwer", "localhost"}), ({"SMTP_Port", "2525"}), ({"SMTP_eMail", KONTO}), ({"SMTP_Wylaczone", "False"}),
+                                   ({"Ścieżka do plików LOG", Folder}), ({"Ścieżka do plików PDF", Folder}), ({"Czy automat", automat}),
+                                   ({"Dodatkowo wysyłaj na adres DW", ""}), ({"Wysyłaj komunikaty o błędach do:", ""}), ({"Co ile sekund sprawdzać zadania", "10"}),
+                                   ({"Czy po błędzie próbować ponownie <Tak/Nie>", "Nie"}), ({"Czy kompresować dokumenty do ZIP <Tak/Nie>", "Nie"}),
+                                   ({"Skasuj plik źródłowy po kompresji <Tak/Nie>", "Nie"}), ({"Hasło dla ZIPa - zapytanie SQL", "'JK_OPTEmail'"})}
+            Rejestr_Zapisz(u(0), u(1))
+        Next
+    End Sub
+
+    ' Runs SQL with the values as parameters @p0, @p1, ...; returns the first column of the first row.
+    Public Function Wykonaj(ByVal sql As String, ByVal ParamArray wartosci() As Object) As Object
+        Using c As New NpgsqlConnection(POLACZENIE), polecenie As New NpgsqlCommand(sql, c)
+            For i As Integer = 0 To wartosci.Length - 1
+                polecenie.Parameters.AddWithValue("p" & i, wartosci(i))
+            Next
+            c.Open()
+            Return polecenie.ExecuteScalar()
+        End Using
+    End Function
+
+    Public Function Wiersz(ByVal sql As String, ByVal ParamArray wartosci() As Object) As DataRow
+        Dim tabela As New DataTable
+        Using c As New NpgsqlConnection(POLACZENIE), adapter As New NpgsqlDataAdapter(sql, c)
+            For i As Integer = 0 To wartosci.Length - 1
+                adapter.SelectCommand.Parameters.AddWithValue("p" & i, wartosci(i))
+            Next
+            adapter.Fill(tabela)
+        End Using
+        Return If(tabela.Rows.Count > 0, tabela.Rows(0), Nothing)
+    End Function
+
+    Public Function Maile() As List(Of MimeMessage)
+        Return Poczta.ReceivedEmail.Select(Function(m) MimeMessage.Load(New MemoryStream(System.Text.Encoding.UTF8.GetBytes(m.Data)))).ToList
+    End Function
+
+    ' The program as My.Application starts it: Form1 created and shown, the DEMO notice answered.
+    Public Function Uruchom() As JK_OPT_Email.Form1
+        Using Odpowiadaj(Function(f) Kliknij(f, "OK"))
+            Dim okno As New JK_OPT_Email.Form1
+            okno.Show()
+            Return okno
+        End Using
+    End Function
+
+    ' Hides the window (answer "Ukryj" to the closing question) and frees it.
+    Public Sub Zamknij(ByVal okno As Form)
+        Using Odpowiadaj(Function(f) Kliknij(f, "Ukryj"))
+            okno.Close()
+        End Using
+        okno.Dispose()
+    End Sub
+
+    ' While the result lives, every modal window is offered to "odpowiedz" (the user) until it answers.
+    Public Function Odpowiadaj(ByVal odpowiedz As Func(Of Form, Boolean)) As IDisposable
+        Dim zegar As New Timer With {.Interval = 50}
+        AddHandler zegar.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If f.Modal AndAlso f.Visible AndAlso odpowiedz(f) Then Exit For
+                                   Next
+                               End Sub
+        zegar.Start()
+        Return zegar
+    End Function
+
+    Public Function Kliknij(ByVal okno As Control, ByVal tekst As String) As Boolean
+        For Each c As Control In okno.Controls
+            If TypeOf c Is Button AndAlso c.Text = tekst Then
+                CType(c, Button).PerformClick()
+                Return True
+            End If
+            If Kliknij(c, tekst) Then Return True
+        Next
+        Return False
+    End Function
+
+    Public Function Tekst_Okna(ByVal okno As Control) As String
+        Return String.Join(" ", okno.Controls.Cast(Of Control).Select(Function(c) c.Text & " " & Tekst_Okna(c)))
+    End Function
+
+    ' Raises a control's event as a click of the user does (its protected On... method).
+    Public Sub Zdarzenie(ByVal obiekt As Object, ByVal metoda As String, ByVal argumenty As EventArgs)
+        obiekt.GetType().GetMethod(metoda, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {argumenty.GetType()}, Nothing).Invoke(obiekt, {argumenty})
+    End Sub
+End Module
