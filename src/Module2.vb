@@ -28,13 +28,14 @@ Module Module2
             If GenerujDokumenty.Sciezka_Do_Plikow_PDF.Trim <> "" Then
 
                 Dim dir As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(GenerujDokumenty.Sciezka_Do_Plikow_PDF)
-                ' This is a prefix match: for ID 12 it returns 12.pdf but also 120.pdf and
-                ' 12_a.pdf.
+                ' The pattern is a prefix match: for ID 12 it also returns 120.pdf, another
+                ' document's file. Only names that go on after the ID with something other than a
+                ' digit are attached (12.pdf, 12_a.pdf).
                 Dim files() As System.IO.FileInfo = dir.GetFiles(_Dokument_ID & "*.*")
                 Dim fi As System.IO.FileInfo
 
                 For Each fi In files
-                    pomList.Add(fi.FullName)
+                    If fi.Name Like _Dokument_ID & "[!0-9]*" Then pomList.Add(fi.FullName)
                 Next fi
 
             End If
@@ -175,13 +176,14 @@ Module Module2
                     End If
                     If Kompresowac = True Then
                         Dim z As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile()
-                        z.AddFile(GenerujDokumenty.Sciezka_Do_Plikow_PDF & "POD_" & _Tabela.Rows(0).Item("DAB_NazwaPliku"))
-                        ' The extension check above already guarantees a non-empty name, so the
-                        ' archive is always encrypted with the trimmed file name as the password.
-                        If _Tabela.Rows(0).Item("DAB_NazwaPliku").ToString.Trim <> "" Then
-                            z.Password = _Tabela.Rows(0).Item("DAB_NazwaPliku").ToString.Trim
+                        ' The archive is encrypted with the password that the setting's SQL
+                        ' expression gives (column Haslo); an empty one leaves it unencrypted. The
+                        ' password and encryption apply to the files added after them.
+                        If _Tabela.Rows(0).Item("Haslo").ToString.Trim <> "" Then
+                            z.Password = _Tabela.Rows(0).Item("Haslo").ToString.Trim
                             z.Encryption = Ionic.Zip.EncryptionAlgorithm.WinZipAes256
                         End If
+                        z.AddFile(GenerujDokumenty.Sciezka_Do_Plikow_PDF & "POD_" & _Tabela.Rows(0).Item("DAB_NazwaPliku"))
                         ' For "scan.pdf" the archive is "POD_scan.pdf.zip".
                         z.Save(GenerujDokumenty.Sciezka_Do_Plikow_PDF & "POD_" & _Tabela.Rows(0).Item("DAB_NazwaPliku") & ".zip")
                         z.Dispose()

@@ -36,9 +36,10 @@ Public Module Module_JK_Funkcje
                 wiadomosc.Subject = temat
                 wiadomosc.Body = tresc
                 wiadomosc.IsBodyHtml = _Html
+                ' The callers build Windows paths; "\" is the folder separator there.
                 If zalaczniki IsNot Nothing Then
                     For Each plik As String In zalaczniki
-                        wiadomosc.Attachments.Add(New Attachment(plik))
+                        wiadomosc.Attachments.Add(New Attachment(plik.Replace("\"c, IO.Path.DirectorySeparatorChar)))
                     Next
                 End If
                 Using klient As New SmtpClient(Ustawienie("SMTP_Serwer"), CInt(Ustawienie("SMTP_Port")))
@@ -49,7 +50,7 @@ Public Module Module_JK_Funkcje
             End Using
             Return True
         Catch ex As Exception
-            Zglos_Blad(ex.Message)
+            Zglos_Blad(ex.Message & If(ex.InnerException Is Nothing, "", " " & ex.InnerException.Message))
             Return False
         End Try
     End Function

@@ -2,7 +2,8 @@ Imports System.IO
 Imports System.Reflection
 Imports JK_Bibliotekax_4.JK_Rejestry
 Imports MimeKit
-Imports netDumbster.smtp
+Imports System.Net
+Imports System.Net.Sockets
 Imports Npgsql
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -13,20 +14,33 @@ Public Module Pomocnik
     Public Const POLACZENIE As String = "Host=localhost;Port=5433;Database=optima;Username=postgres"
     Public Const KONTO As String = "konto@localhost"
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "jk_opt_email_testy")
-    Public ReadOnly Poczta As SimpleSmtpServer = SimpleSmtpServer.Start(2525)
+    Private ReadOnly Odebrane As New List(Of MimeMessage)
+    Private Serwer As TcpListener
 
-    ' An empty database without the program's tables, no mail, and the settings that a user saved.
-    Public Sub Od_Nowa(Optional ByVal automat As String = "0")
+    ' An empty database without the program's tables, no mail, and the settings that a user saved
+    ' (with "ustawienia": name, value, name, value, ... instead of the usual ones).
+    Public Sub Od_Nowa(ByVal ParamArray ustawienia() As String)
         Wykonaj("drop table if exists jk_opt_email, jk_opt_email_szablony; truncate cdn.tranag, cdn.kontrahenci, cdn.operatorzy, cdn.srszlecenia, cdn.dokrelacje, cdn.doknag, cdn.doknagpliki, cdn.danebinarne")
-        Poczta.ClearReceivedEmail()
+        If Serwer Is Nothing Then
+            Serwer = New TcpListener(IPAddress.Loopback, 2525)
+            Serwer.Start()
+            Dim watek As New Threading.Thread(AddressOf Odbieraj) With {.IsBackground = True}
+            watek.Start()
+        End If
+        SyncLock Odebrane
+            Odebrane.Clear()
+        End SyncLock
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         Directory.CreateDirectory(Folder)
         For Each u As String() In {({"SMTP_Serwer", "localhost"}), ({"SMTP_Port", "2525"}), ({"SMTP_eMail", KONTO}), ({"SMTP_Wylaczone", "False"}),
-                                   ({"Ścieżka do plików LOG", Folder}), ({"Ścieżka do plików PDF", Folder}), ({"Czy automat", automat}),
+                                   ({"Ścieżka do plików LOG", Folder}), ({"Ścieżka do plików PDF", Folder}), ({"Czy automat", "0"}),
                                    ({"Dodatkowo wysyłaj na adres DW", ""}), ({"Wysyłaj komunikaty o błędach do:", ""}), ({"Co ile sekund sprawdzać zadania", "10"}),
                                    ({"Czy po błędzie próbować ponownie <Tak/Nie>", "Nie"}), ({"Czy kompresować dokumenty do ZIP <Tak/Nie>", "Nie"}),
                                    ({"Skasuj plik źródłowy po kompresji <Tak/Nie>", "Nie"}), ({"Hasło dla ZIPa - zapytanie SQL", "'JK_OPTEmail'"})}
             Rejestr_Zapisz(u(0), u(1))
+        Next
+        For i As Integer = 0 To ustawienia.Length - 1 Step 2
+            Rejestr_Zapisz(ustawienia(i), ustawienia(i + 1))
         Next
     End Sub
 
@@ -53,8 +67,38 @@ Public Module Pomocnik
     End Function
 
     Public Function Maile() As List(Of MimeMessage)
-        Return Poczta.ReceivedEmail.Select(Function(m) MimeMessage.Load(New MemoryStream(System.Text.Encoding.UTF8.GetBytes(m.Data)))).ToList
+        SyncLock Odebrane
+            Return Odebrane.ToList
+        End SyncLock
     End Function
+
+    ' The SMTP listener: takes every message (one connection at a time) and keeps it.
+    Private Sub Odbieraj()
+        Do
+            Using klient As TcpClient = Serwer.AcceptTcpClient(), strumien As NetworkStream = klient.GetStream(),
+                  czytnik As New StreamReader(strumien, System.Text.Encoding.UTF8), pisarz As New StreamWriter(strumien) With {.AutoFlush = True, .NewLine = vbCrLf}
+                pisarz.WriteLine("220 localhost")
+                Do
+                    Dim polecenie As String = czytnik.ReadLine()
+                    If polecenie Is Nothing OrElse polecenie.ToUpper.StartsWith("QUIT") Then Exit Do
+                    If polecenie.ToUpper = "DATA" Then
+                        pisarz.WriteLine("354 dalej")
+                        Dim tresc As New System.Text.StringBuilder
+                        Dim linia As String = czytnik.ReadLine()
+                        Do While linia <> "."
+                            tresc.Append(If(linia.StartsWith("."), linia.Substring(1), linia)).Append(vbCrLf)
+                            linia = czytnik.ReadLine()
+                        Loop
+                        SyncLock Odebrane
+                            Odebrane.Add(MimeMessage.Load(New MemoryStream(System.Text.Encoding.UTF8.GetBytes(tresc.ToString))))
+                        End SyncLock
+                    End If
+                    pisarz.WriteLine("250 OK")
+                Loop
+                pisarz.WriteLine("221 koniec")
+            End Using
+        Loop
+    End Sub
 
     ' The program as My.Application starts it: Form1 created and shown, the DEMO notice answered.
     Public Function Uruchom() As JK_OPT_Email.Form1
