@@ -11,10 +11,12 @@ Public Class Form2
 
         Dim DB As DataTable = Tabela_Select("*", "JK_OPT_Email_Szablony", "JK_OPT_Email_Szablony_ID = " & _ID_Szablonu, "", False, Nothing)
 
-        TextBox_Nazwa.Text = DB.Rows(0).Item("JK_OPT_Email_Szablony_Nazwa")
-
         ComboBox_Typ.Items.Add("Handlowe")
         ComboBox_Typ.Items.Add("Serwisowe")
+
+        ' A new template (_ID_Szablonu = -1) has no row yet, so it opens empty.
+        If DB.Rows.Count = 0 Then Exit Sub
+        TextBox_Nazwa.Text = DB.Rows(0).Item("JK_OPT_Email_Szablony_Nazwa")
 
         ' TypDokumentu is stored 1-based, so 1 is "Handlowe" and 2 is "Serwisowe". The order of
         ' the Items.Add calls above decides that mapping, and saving writes SelectedIndex + 1

@@ -44,6 +44,24 @@ Public Module Pomocnik
         Next
     End Sub
 
+    ' Three contractors (payer, subject, recipient), operator 5 and trade document "id".
+    Public Sub Dokument_Handlowy(ByVal id As Integer, ByVal typ As Integer, Optional ByVal emailOdbiorcy As String = "odbiorca@firma.pl")
+        If Wykonaj("select count(*) from cdn.kontrahenci") = 0 Then
+            Wykonaj("insert into cdn.kontrahenci values (1, 'PLAT', 'Płatnik SA', 'platnik@firma.pl'), (2, 'POD', 'Podmiot SA', 'podmiot@firma.pl'), (3, 'ODB', 'Odbiorca SA', @p0)", emailOdbiorcy)
+            Wykonaj("insert into cdn.operatorzy values (5, 'Kowalski', 'operator@localhost', '123-456')")
+        End If
+        Wykonaj("insert into cdn.tranag values (@p0, @p1, @p2, 1, 2, 3, 5, 'trn@firma.pl', @p3)", id, typ, "FS/" & id & "/2026", "Do TR:  TR/7" & vbCr & vbLf & "druga linia")
+    End Sub
+
+    Public Function Szablon(ByVal typ As Integer, ByVal adresat As String, ByVal temat As String, ByVal tresc As String, Optional ByVal rodzic As Integer = -1, Optional ByVal zapytanie As String = "") As Integer
+        Return Wykonaj("insert into jk_opt_email_szablony (jk_opt_email_szablony_parentid, jk_opt_email_szablony_typdokumentu, jk_opt_email_szablony_nazwa, jk_opt_email_szablony_do, jk_opt_email_szablony_temat, jk_opt_email_szablony_wiadomosc, jk_opt_email_szablony_zapytaniesql) values (@p0, @p1, @p2, @p3, @p4, @p5, @p6) returning jk_opt_email_szablony_id",
+                       rodzic, typ, "szablon " & Guid.NewGuid.ToString, adresat, temat, tresc, zapytanie)
+    End Function
+
+    Public Function Zadanie(ByVal typ As Integer, ByVal dokument As Integer, ByVal szablon As Integer) As Integer
+        Return Wykonaj("insert into jk_opt_email (jk_opt_email_typdokumentu, jk_opt_email_iddokumentu, jk_opt_email_szablonyid) values (@p0, @p1, @p2) returning jk_opt_email_id", typ, dokument, szablon)
+    End Function
+
     ' Runs SQL with the values as parameters @p0, @p1, ...; returns the first column of the first row.
     Public Function Wykonaj(ByVal sql As String, ByVal ParamArray wartosci() As Object) As Object
         Using c As New NpgsqlConnection(POLACZENIE), polecenie As New NpgsqlCommand(sql, c)
@@ -115,6 +133,15 @@ Public Module Pomocnik
             okno.Close()
         End Using
         okno.Dispose()
+    End Sub
+
+    ' Lets the program work (timers, window manager) until the condition holds, 10 seconds at most.
+    Public Sub Czekaj(ByVal warunek As Func(Of Boolean))
+        Dim koniec As Date = Now.AddSeconds(10)
+        Do Until warunek() OrElse Now > koniec
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
     End Sub
 
     ' While the result lives, every modal window is offered to "odpowiedz" (the user) until it answers.
