@@ -8,15 +8,15 @@ Public Class SzablonyTesty
     End Function
 
     <Fact>
-    Public Sub Ikona_konfiguracji_otwiera_liste_szablonow_a_Dodaj_nowy_pusty_edytor()
+    Public Sub Ikona_konfiguracji_otwiera_liste_szablonow_z_ktorej_Dodaj_nowy_i_Edytuj_otwieraja_edytor()
         Od_Nowa("Czy automat", "1")
         Dim okno = Uruchom()
         Wykonaj("insert into jk_opt_email_szablony (jk_opt_email_szablony_parentid, jk_opt_email_szablony_typdokumentu, jk_opt_email_szablony_nazwa) values (-1, 2, 'Serwis'), (-1, 1, 'Faktury'), (1, -1, 'Pozycje')")
-        Dim pozycje As String() = Nothing, edytuj As New List(Of Boolean), nazwa As String = Nothing, typy As String() = Nothing, wybrany As Integer
+        Dim pozycje As String() = Nothing, edytuj As New List(Of Boolean), edytory As New List(Of String), typy As String() = Nothing, wybrany As Integer
         Using Odpowiadaj(Function(f)
                              If TypeOf f Is JK_OPT_Email.Form2 Then
                                  Dim nowy As JK_OPT_Email.Form2 = f
-                                 nazwa = nowy.TextBox_Nazwa.Text
+                                 edytory.Add(nowy.TextBox_Nazwa.Text & "|" & nowy.ComboBox_Typ.Text)
                                  typy = nowy.ComboBox_Typ.Items.Cast(Of String).ToArray
                                  nowy.Close()
                                  Return True
@@ -32,6 +32,8 @@ Public Class SzablonyTesty
                              ' The editor opens after this answer, as a click of the user's own.
                              lista.BeginInvoke(Sub()
                                                    lista.Button_DodajNowy.PerformClick()
+                                                   lista.ListBox1.SelectedIndex = 1
+                                                   lista.Button_Edytuj.PerformClick()
                                                    lista.Close()
                                                End Sub)
                              Return True
@@ -44,7 +46,7 @@ Public Class SzablonyTesty
         Assert.Equal({"[HA] Faktury", "[SRV] Serwis"}, pozycje)
         Assert.Equal(-1, wybrany)
         Assert.Equal({True, False}, edytuj)
-        Assert.Equal("", nazwa)
+        Assert.Equal({"|", "Serwis|Serwisowe"}, edytory)
         Assert.Equal({"Handlowe", "Serwisowe"}, typy)
     End Sub
 
