@@ -38,7 +38,7 @@ Public Class EkranyTesty
         Assert.Equal({1, 0}, {usuniete("jk_opt_email_zakonczony"), usuniete("jk_opt_email_poprawnie")})
         Assert.Equal("zadanie usunięte", usuniete("jk_opt_email_rezultat"))
         Assert.NotEqual(DBNull.Value, usuniete("jk_opt_email_koniec"))
-        Assert.Equal({"Wysłano.", "1"}, {Wykonaj("select jk_opt_email_rezultat from jk_opt_email where jk_opt_email_id = @p0", wyslane), Wykonaj("select jk_opt_email_poprawnie::text from jk_opt_email where jk_opt_email_id = @p0", wyslane)})
+        Assert.Equal({"Wysłano.", "1"}, {Rezultat(wyslane), Wykonaj("select jk_opt_email_poprawnie::text from jk_opt_email where jk_opt_email_id = @p0", wyslane)})
     End Sub
 
     <Fact>
@@ -78,7 +78,7 @@ Public Class EkranyTesty
         okno.CheckBox_Automat.Checked = False
         Zamknij(okno)
 
-        Assert.Equal("Wersja DEMO!!! Wysłano.", Wykonaj("select jk_opt_email_rezultat from jk_opt_email where jk_opt_email_id = @p0", id))
+        Assert.Equal("Wersja DEMO!!! Wysłano.", Rezultat(id))
         Assert.Equal("0", Rejestr_Odczytaj("Czy automat"))
     End Sub
 

@@ -73,6 +73,10 @@ Public Module Pomocnik
         End Using
     End Function
 
+    Public Function Rezultat(ByVal zadanie As Integer) As String
+        Return Wykonaj("select jk_opt_email_rezultat from jk_opt_email where jk_opt_email_id = @p0", zadanie)
+    End Function
+
     Public Function Wiersz(ByVal sql As String, ByVal ParamArray wartosci() As Object) As DataRow
         Dim tabela As New DataTable
         Using c As New NpgsqlConnection(POLACZENIE), adapter As New NpgsqlDataAdapter(sql, c)
@@ -154,6 +158,14 @@ Public Module Pomocnik
                                End Sub
         zegar.Start()
         Return zegar
+    End Function
+
+    ' Answers "OK" to every message and keeps its text.
+    Public Function Odpowiadaj_OK(ByVal komunikaty As List(Of String)) As IDisposable
+        Return Odpowiadaj(Function(f)
+                              komunikaty.Add(Tekst_Okna(f))
+                              Return Kliknij(f, "OK")
+                          End Function)
     End Function
 
     Public Function Kliknij(ByVal okno As Control, ByVal tekst As String) As Boolean

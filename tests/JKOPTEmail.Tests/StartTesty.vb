@@ -4,10 +4,7 @@ Public Class StartTesty
         Od_Nowa()
         Dim komunikaty As New List(Of String)
         Dim okno As JK_OPT_Email.Form1
-        Using Odpowiadaj(Function(f)
-                             komunikaty.Add(Tekst_Okna(f))
-                             Return Kliknij(f, "OK")
-                         End Function)
+        Using Odpowiadaj_OK(komunikaty)
             okno = New JK_OPT_Email.Form1
             okno.Show()
         End Using

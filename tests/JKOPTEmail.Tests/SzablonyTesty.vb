@@ -57,10 +57,7 @@ Public Class SzablonyTesty
         Wykonaj("insert into jk_opt_email_szablony (jk_opt_email_szablony_parentid, jk_opt_email_szablony_typdokumentu, jk_opt_email_szablony_nazwa) values (-1, 1, 'Zajęta')")
         Dim okno = Edytor(-1)
         Dim komunikaty As New List(Of String)
-        Using Odpowiadaj(Function(f)
-                             komunikaty.Add(Tekst_Okna(f))
-                             Return Kliknij(f, "OK")
-                         End Function)
+        Using Odpowiadaj_OK(komunikaty)
             okno.Button_Zapisz.PerformClick()
             okno.TextBox_Nazwa.Text = "Zajęta"
             okno.Button_Zapisz.PerformClick()
@@ -119,10 +116,7 @@ Public Class SzablonyTesty
         Zamknij(Uruchom())
         Dim okno = Edytor(-1)
         Dim komunikaty As New List(Of String)
-        Using Odpowiadaj(Function(f)
-                             komunikaty.Add(Tekst_Okna(f))
-                             Return Kliknij(f, "OK")
-                         End Function)
+        Using Odpowiadaj_OK(komunikaty)
             Dim dodaj = Sub(id As Integer, standardowy As Boolean)
                             okno.NumericUpDown_ID_Wydruku.Value = id
                             okno.CheckBox_Wydruk_Standardowy.Checked = standardowy

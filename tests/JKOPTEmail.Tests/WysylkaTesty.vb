@@ -15,10 +15,6 @@ Public Class WysylkaTesty
         Wykonaj("insert into cdn.danebinarne values (60 + @p0, @p1, 0, 13, @p2)", id, nazwa, System.Text.Encoding.ASCII.GetBytes(PDF_BAJTY))
     End Sub
 
-    Private Shared Function Rezultat(ByVal zadanie As Integer) As String
-        Return Wykonaj("select jk_opt_email_rezultat from jk_opt_email where jk_opt_email_id = @p0", zadanie)
-    End Function
-
     Private Shared Sub Wyslij(ByVal okno As JK_OPT_Email.Form1)
         okno.Button_WyslijTeraz.PerformClick()
     End Sub
