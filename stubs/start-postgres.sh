@@ -13,8 +13,13 @@ if [ ! -s "$data/PG_VERSION" ]; then
     [ "$(id -u)" = 0 ] && chown postgres "$data"
     as_pg "$bin/initdb" -D "$data" -U postgres --auth=trust -E UTF8 --locale=C.UTF-8 >/dev/null
 fi
-as_pg "$bin/pg_ctl" -D "$data" -l "$data/server.log" -w status >/dev/null 2>&1 ||
-    as_pg "$bin/pg_ctl" -D "$data" -l "$data/server.log" -w -o "-p $port -k /tmp -c listen_addresses=localhost" start >/dev/null
+# Waits for the server, starting it while it is not running (a stopped one may take a moment to go).
+for _ in $(seq 30); do
+    "$bin/pg_isready" -q -h localhost -p "$port" && break
+    as_pg "$bin/pg_ctl" -D "$data" status >/dev/null 2>&1 ||
+        as_pg "$bin/pg_ctl" -D "$data" -l "$data/server.log" -w -o "-p $port -k /tmp -c listen_addresses=localhost" start >/dev/null || true
+    sleep 1
+done
 if [ -z "$(psql -h localhost -p "$port" -U postgres -tAc "select 1 from pg_database where datname = 'optima'")" ]; then
     psql -h localhost -p "$port" -U postgres -qc "create database optima"
     psql -h localhost -p "$port" -U postgres -d optima -q -v ON_ERROR_STOP=1 -f "$here/optima.sql"
