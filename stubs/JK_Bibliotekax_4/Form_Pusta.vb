@@ -49,7 +49,8 @@ Public Class Form_Pusta
         TSMI_AutoStart.Checked = Not TSMI_AutoStart.Checked
     End Sub
 
-    ' One name/value grid for the library's settings and the program's parameters, saved on OK.
+    ' One name/value grid for the library's settings and the program's parameters (stored by OnLoad
+    ' already), saved on OK.
     Private Sub TSMI_UstawieniaSMTP_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMI_UstawieniaSMTP.Click
         Using okno As New Form With {.Text = "Ustawienia", .ClientSize = New Size(640, 420), .StartPosition = FormStartPosition.CenterParent}
             Dim siatka As New DataGridView With {.Dock = DockStyle.Top, .Height = 370, .AllowUserToAddRows = False, .RowHeadersVisible = False,
@@ -62,7 +63,7 @@ Public Class Form_Pusta
             Next
             If DGV_Par_Dodatkowe IsNot Nothing Then
                 For Each parametr As String() In DGV_Par_Dodatkowe
-                    siatka.Rows.Add(parametr(0), IIf(Rejestr_Czy_jest(parametr(0)), Rejestr_Odczytaj(parametr(0)), parametr(1)))
+                    siatka.Rows.Add(parametr(0), Rejestr_Odczytaj(parametr(0)))
                 Next
             End If
             Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(452, 384), .Size = New Size(88, 26)}
