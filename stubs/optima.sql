@@ -1,5 +1,6 @@
 -- Stand-in for the Optima database on SQL Server: PostgreSQL tables of schema CDN with just the
 -- columns that JK_OPT_Email's queries read, and a "+" operator that joins text as T-SQL does.
+-- Integers become booleans implicitly in this database, as SQL Server turns 0 and 1 into bit.
 CREATE SCHEMA cdn;
 
 CREATE TABLE cdn.kontrahenci (
@@ -62,3 +63,5 @@ CREATE TABLE cdn.danebinarne (
 );
 
 CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = textcat);
+
+UPDATE pg_cast SET castcontext = 'i' WHERE castsource = 'integer'::regtype AND casttarget = 'boolean'::regtype;

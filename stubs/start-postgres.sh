@@ -20,8 +20,9 @@ for _ in $(seq 30); do
         as_pg "$bin/pg_ctl" -D "$data" -l "$data/server.log" -w -o "-p $port -k /tmp -c listen_addresses=localhost" start >/dev/null || true
     sleep 1
 done
-if [ -z "$(psql -h localhost -p "$port" -U postgres -tAc "select 1 from pg_database where datname = 'optima'")" ]; then
-    psql -h localhost -p "$port" -U postgres -qc "create database optima"
+# A database made by an older optima.sql (integers not yet implicitly booleans) is made anew.
+if [ "$(psql -h localhost -p "$port" -U postgres -d optima -tAc "select castcontext from pg_cast where castsource = 'integer'::regtype and casttarget = 'boolean'::regtype" 2>/dev/null)" != i ]; then
+    psql -h localhost -p "$port" -U postgres -qc "drop database if exists optima" -c "create database optima"
     psql -h localhost -p "$port" -U postgres -d optima -q -v ON_ERROR_STOP=1 -f "$here/optima.sql"
 fi
 echo "PostgreSQL on localhost:$port, database optima"

@@ -48,7 +48,7 @@ Public Class WysylkaTesty
         Assert.Equal("<p>Płatnik SA, ODB, Kowalski 123-456</p><ul><li>A 12</li><li>B 12</li></ul>", mail.HtmlBody.TrimEnd)
         Assert.Equal({"12.pdf", "12_a.pdf"}, Zalaczniki(mail))
         Dim rekord As DataRow = Wiersz("select * from jk_opt_email where jk_opt_email_id = @p0", id)
-        Assert.Equal({1, 1}, {rekord("jk_opt_email_zakonczony"), rekord("jk_opt_email_poprawnie")})
+        Assert.Equal({True, True}, {rekord("jk_opt_email_zakonczony"), rekord("jk_opt_email_poprawnie")})
         Assert.Equal("Wersja DEMO!!! Wysłano.", rekord("jk_opt_email_rezultat"))
         Assert.Equal("odbiorca@firma.pl", rekord("jk_opt_email_adresat"))
         Assert.Equal("Faktura FS/12/2026 (Do TR:  TR/7) ab", rekord("jk_opt_email_temat"))
@@ -149,6 +149,6 @@ Public Class WysylkaTesty
         Wyslij(okno)
         Zamknij(okno)
         Assert.StartsWith("Wersja DEMO!!! Błąd! ", Rezultat(odrzucone))
-        Assert.Equal(0, Wykonaj("select jk_opt_email_poprawnie from jk_opt_email where jk_opt_email_id = @p0 and jk_opt_email_zakonczony = 1", odrzucone))
+        Assert.Equal(False, Wykonaj("select jk_opt_email_poprawnie from jk_opt_email where jk_opt_email_id = @p0 and jk_opt_email_zakonczony = 1", odrzucone))
     End Sub
 End Class
