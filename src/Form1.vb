@@ -47,9 +47,6 @@ Public Class Form1
         ' run.
         If Not Rejestr_Czy_jest("Czy automat") Then Rejestr_Zapisz("Czy automat", "0")
         CheckBox_Automat.Checked = Rejestr_Odczytaj("Czy automat").ToString.ToUpper = "1"
-        If _Czy_Wersja_Demo Then
-            JK_Komunikat(, _Ikona.Zastanawiajacy, , "||Wersja DEMO wysyła pocztę tylko na adres ustawiony w konfiguracji SMTP!||" + _SMTP_eMail)
-        End If
         ' Sending is enabled only when the SMTP_Wylaczone key exists and is not true. Otherwise
         ' WyslijTeraz returns at once and _SMTP_eMail keeps its previous value.
         If Not Rejestr_Czy_jest("SMTP_Wylaczone") Then
@@ -63,6 +60,9 @@ Public Class Form1
                 Czy_SMTP = True
                 _SMTP_eMail = Rejestr_Odczytaj("SMTP_eMail").ToString.Trim
             End If
+        End If
+        If _Czy_Wersja_Demo Then
+            JK_Komunikat(, _Ikona.Zastanawiajacy, , "||Wersja DEMO wysyła pocztę tylko na adres ustawiony w konfiguracji SMTP!||" + _SMTP_eMail)
         End If
         Dodatkowo_Wysylaj_Do = Rejestr_Odczytaj("Dodatkowo wysyłaj na adres DW").ToString.Trim
         Sciezka_Do_Plikow_PDF = JK_LastChar(Rejestr_Odczytaj("Ścieżka do plików PDF").ToString.Trim(), "\")
@@ -274,10 +274,10 @@ Public Class Form1
         Dim dt As DataTable
         ' With retry on, this also picks up finished rows whose Poprawnie is 0, so failed jobs are
         ' sent again on every pass. Rows marked "zadanie usunięte" by the delete button also carry
-        ' Poprawnie = 0 and match this filter too.
+        ' Poprawnie = 0; they are skipped below.
         dt = Tabela_Select("*", "JK_OPT_Email", "JK_OPT_Email_Zakonczony = 0 " & IIf(Probowac_Ponownie, " or JK_OPT_Email_Poprawnie = 0", ""), "")
         For Each row As DataRow In dt.Rows
-            WyslijPoczte(row)
+            If row("JK_OPT_Email_Rezultat").ToString <> "zadanie usunięte" Then WyslijPoczte(row)
         Next
         Me.Enabled = True
         ' The refresh handler re-enables both timers itself, so Timer_Wykonaj is already on before

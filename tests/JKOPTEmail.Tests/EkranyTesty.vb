@@ -23,22 +23,30 @@ Public Class EkranyTesty
 
     <Fact>
     Public Sub Usun_konczy_czekajace_zadanie_a_wyslane_zostawia()
-        Od_Nowa()
+        Od_Nowa("Czy po błędzie próbować ponownie <Tak/Nie>", "Tak")
         Dim okno = Uruchom()
-        Dim czeka As Integer = Zadanie(1, 12, 1)
+        Dokument_Handlowy(12, 320)
+        Dim czeka As Integer = Zadanie(1, 12, Szablon(1, "@@TrN_OdbEmail@@", "Faktura", "Treść"))
         Dim wyslane As Integer = Zadanie(1, 13, 1)
         Wykonaj("update jk_opt_email set jk_opt_email_zakonczony = 1, jk_opt_email_poprawnie = 1, jk_opt_email_rezultat = 'Wysłano.' where jk_opt_email_id = @p0", wyslane)
         okno.RadioButton_ObaTypy.Checked = True
         For Each id As Integer In {wyslane, czeka}
             Zdarzenie(okno.DGV_Elem, "OnCellClick", New DataGridViewCellEventArgs(okno.DGV_Usun_Zadanie.Index, Array.IndexOf(ID_w_siatce(okno), id)))
         Next
+        ' The grid's check boxes: both rows finished, only the sent one correct.
+        Dim pola = Function(w As DataGridViewRow) {w.Cells("DGV_JK_OPT_Email_Zakonczony").FormattedValue, w.Cells("DGV_JK_OPT_Email_Poprawnie").FormattedValue}
+        Assert.Equal({True, True}, pola(okno.DGV_Elem.Rows(Array.IndexOf(ID_w_siatce(okno), wyslane))))
+        Assert.Equal({True, False}, pola(okno.DGV_Elem.Rows(Array.IndexOf(ID_w_siatce(okno), czeka))))
+        ' With retry on, a deleted job is not sent.
+        okno.Button_WyslijTeraz.PerformClick()
         Zamknij(okno)
 
+        Assert.Empty(Maile())
         Dim usuniete As DataRow = Wiersz("select * from jk_opt_email where jk_opt_email_id = @p0", czeka)
-        Assert.Equal({1, 0}, {usuniete("jk_opt_email_zakonczony"), usuniete("jk_opt_email_poprawnie")})
+        Assert.Equal({True, False}, {usuniete("jk_opt_email_zakonczony"), usuniete("jk_opt_email_poprawnie")})
         Assert.Equal("zadanie usunięte", usuniete("jk_opt_email_rezultat"))
         Assert.NotEqual(DBNull.Value, usuniete("jk_opt_email_koniec"))
-        Assert.Equal({"Wysłano.", "1"}, {Rezultat(wyslane), Wykonaj("select jk_opt_email_poprawnie::text from jk_opt_email where jk_opt_email_id = @p0", wyslane)})
+        Assert.Equal({"Wysłano.", "true"}, {Rezultat(wyslane), Wykonaj("select jk_opt_email_poprawnie::text from jk_opt_email where jk_opt_email_id = @p0", wyslane)})
     End Sub
 
     <Fact>

@@ -1,7 +1,7 @@
 Public Class StartTesty
     <Fact>
     Public Sub Start_tworzy_tabele_i_pokazuje_kolejke_w_wersji_DEMO()
-        Od_Nowa()
+        Od_Nowa("SMTP_eMail", "start@localhost")
         Dim komunikaty As New List(Of String)
         Dim okno As JK_OPT_Email.Form1
         Using Odpowiadaj_OK(komunikaty)
@@ -9,7 +9,7 @@ Public Class StartTesty
             okno.Show()
         End Using
         Try
-            Assert.Contains(komunikaty, Function(k) k.Contains("Wersja DEMO wysyła pocztę tylko na adres ustawiony w konfiguracji SMTP!"))
+            Assert.Contains(komunikaty, Function(k) k.Contains("Wersja DEMO wysyła pocztę tylko na adres ustawiony w konfiguracji SMTP!") AndAlso k.Contains("start@localhost"))
             Assert.Contains("DEMO", okno.Text)
             Assert.Equal("jk_opt_email", Wykonaj("select to_regclass('jk_opt_email')::text"))
             Assert.Equal("jk_opt_email_szablony", Wykonaj("select to_regclass('jk_opt_email_szablony')::text"))
