@@ -32,17 +32,17 @@ Module Module1
 
                 ' eMail Do: 
                 _Adresat = _Szablon.Rows(0).Item("JK_OPT_Email_Szablony_Do")
-                _Adresat = _Adresat.Replace("@@TrN_NumerPelny@@", _TrwaleNag.Rows(0)("TrN_NumerPelny"))
-                _Adresat = _Adresat.Replace("@@Platnik_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod"))
-                _Adresat = _Adresat.Replace("@@Podmiot_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod1"))
-                _Adresat = _Adresat.Replace("@@Odbiorca_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod2"))
-                _Adresat = _Adresat.Replace("@@Platnik_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa1"))
-                _Adresat = _Adresat.Replace("@@Podmiot_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa11"))
-                _Adresat = _Adresat.Replace("@@Odbiorca_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa12"))
-                _Adresat = _Adresat.Replace("@@Platnik_Email@@", _TrwaleNag.Rows(0)("Knt_Email"))
-                _Adresat = _Adresat.Replace("@@Podmiot_Email@@", _TrwaleNag.Rows(0)("Knt_Email1"))
-                _Adresat = _Adresat.Replace("@@Odbiorca_Email@@", _TrwaleNag.Rows(0)("Knt_Email2"))
-                _Adresat = _Adresat.Replace("@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@TrN_NumerPelny@@", _TrwaleNag.Rows(0)("TrN_NumerPelny"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Platnik_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Podmiot_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod1"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Odbiorca_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod2"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Platnik_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa1"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Podmiot_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa11"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Odbiorca_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa12"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Platnik_Email@@", _TrwaleNag.Rows(0)("Knt_Email"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Podmiot_Email@@", _TrwaleNag.Rows(0)("Knt_Email1"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@Odbiorca_Email@@", _TrwaleNag.Rows(0)("Knt_Email2"))
+                _Adresat = Wstaw_Wartosc(_Adresat, "@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
 
                 _config_pocz = InStr(_Adresat, "@@SQL")
                 _config_koniec = InStr(_Adresat, "SQL@@")
@@ -59,25 +59,25 @@ Module Module1
                 ' Temat
 
                 _Temat = _Szablon.Rows(0).Item("JK_OPT_Email_Szablony_Temat")
-                _Temat = _Temat.Replace("@@TrN_NumerPelny@@", _TrwaleNag.Rows(0)("TrN_NumerPelny"))
-                _Temat = _Temat.Replace("@@Platnik_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod"))
-                _Temat = _Temat.Replace("@@Podmiot_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod1"))
-                _Temat = _Temat.Replace("@@Odbiorca_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod2"))
-                _Temat = _Temat.Replace("@@Platnik_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa1"))
-                _Temat = _Temat.Replace("@@Podmiot_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa11"))
-                _Temat = _Temat.Replace("@@Odbiorca_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa12"))
-                _Temat = _Temat.Replace("@@Platnik_Email@@", _TrwaleNag.Rows(0)("Knt_Email"))
-                _Temat = _Temat.Replace("@@Podmiot_Email@@", _TrwaleNag.Rows(0)("Knt_Email1"))
-                _Temat = _Temat.Replace("@@Odbiorca_Email@@", _TrwaleNag.Rows(0)("Knt_Email2"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@TrN_NumerPelny@@", _TrwaleNag.Rows(0)("TrN_NumerPelny"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Platnik_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Podmiot_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod1"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Odbiorca_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod2"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Platnik_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa1"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Podmiot_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa11"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Odbiorca_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa12"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Platnik_Email@@", _TrwaleNag.Rows(0)("Knt_Email"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Podmiot_Email@@", _TrwaleNag.Rows(0)("Knt_Email1"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Odbiorca_Email@@", _TrwaleNag.Rows(0)("Knt_Email2"))
 
-                _Temat = _Temat.Replace("@@Numer_TR_z_opisu@@", _TrwaleNag.Rows(0)("TrN_Opis").ToString.Trim.Replace("Do TR:  ", ""))
+                _Temat = Wstaw_Wartosc(_Temat, "@@Numer_TR_z_opisu@@", _TrwaleNag.Rows(0)("TrN_Opis").ToString.Trim.Replace("Do TR:  ", ""))
 
-                _Temat = _Temat.Replace("@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
+                _Temat = Wstaw_Wartosc(_Temat, "@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
 
                 If InStr(_TrwaleNag.Rows(0)("TrN_Opis"), vbCr) > 0 Then
-                    _Temat = _Temat.Replace("@@Opis_Dokumentu_1_Linia@@", Mid(_TrwaleNag.Rows(0)("TrN_Opis"), 1, InStr(_TrwaleNag.Rows(0)("TrN_Opis"), vbCr) - 1))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Opis_Dokumentu_1_Linia@@", Mid(_TrwaleNag.Rows(0)("TrN_Opis"), 1, InStr(_TrwaleNag.Rows(0)("TrN_Opis"), vbCr) - 1))
                 Else
-                    _Temat = _Temat.Replace("@@Opis_Dokumentu_1_Linia@@", _TrwaleNag.Rows(0)("TrN_Opis"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Opis_Dokumentu_1_Linia@@", _TrwaleNag.Rows(0)("TrN_Opis"))
                 End If
 
 
@@ -158,25 +158,25 @@ Module Module1
 
                 Next
 
-                _Tresc = _Tresc.Replace("@@TrN_TrNID@@", _TrwaleNag.Rows(0)("TrN_TrNID"))
-                _Tresc = _Tresc.Replace("@@TrN_NumerPelny@@", _TrwaleNag.Rows(0)("TrN_NumerPelny"))
-                _Tresc = _Tresc.Replace("@@Platnik_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod"))
-                _Tresc = _Tresc.Replace("@@Podmiot_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod1"))
-                _Tresc = _Tresc.Replace("@@Odbiorca_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod2"))
-                _Tresc = _Tresc.Replace("@@Platnik_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa1"))
-                _Tresc = _Tresc.Replace("@@Podmiot_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa11"))
-                _Tresc = _Tresc.Replace("@@Odbiorca_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa12"))
-                _Tresc = _Tresc.Replace("@@Operator_Nazwisko@@", _Operatorzy_.Rows(0)("Ope_Nazwisko"))
-                _Tresc = _Tresc.Replace("@@Operator_Email@@", _Operatorzy_.Rows(0)("Ope_Email"))
-                _Tresc = _Tresc.Replace("@@Operator_Telefon@@", _Operatorzy_.Rows(0)("Ope_Telefon"))
-                _Tresc = _Tresc.Replace("@@Platnik_Email@@", _TrwaleNag.Rows(0)("Knt_Email"))
-                _Tresc = _Tresc.Replace("@@Podmiot_Email@@", _TrwaleNag.Rows(0)("Knt_Email1"))
-                _Tresc = _Tresc.Replace("@@Odbiorca_Email@@", _TrwaleNag.Rows(0)("Knt_Email2"))
-                _Tresc = _Tresc.Replace("@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@TrN_TrNID@@", _TrwaleNag.Rows(0)("TrN_TrNID"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@TrN_NumerPelny@@", _TrwaleNag.Rows(0)("TrN_NumerPelny"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Platnik_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Podmiot_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod1"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Odbiorca_Kod@@", _TrwaleNag.Rows(0)("Knt_Kod2"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Platnik_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa1"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Podmiot_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa11"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Odbiorca_Nazwa1@@", _TrwaleNag.Rows(0)("Knt_Nazwa12"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Operator_Nazwisko@@", _Operatorzy_.Rows(0)("Ope_Nazwisko"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Operator_Email@@", _Operatorzy_.Rows(0)("Ope_Email"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Operator_Telefon@@", _Operatorzy_.Rows(0)("Ope_Telefon"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Platnik_Email@@", _TrwaleNag.Rows(0)("Knt_Email"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Podmiot_Email@@", _TrwaleNag.Rows(0)("Knt_Email1"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Odbiorca_Email@@", _TrwaleNag.Rows(0)("Knt_Email2"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
 
-                _Tresc = _Tresc.Replace("@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@TrN_OdbEmail@@", _TrwaleNag.Rows(0)("TrN_OdbEmail"))
 
-                _Tresc = _Tresc.Replace("@@Numer_TR_z_opisu@@", _TrwaleNag.Rows(0)("TrN_Opis").ToString.Trim.Replace("Do TR:  ", ""))
+                _Tresc = Wstaw_Wartosc(_Tresc, "@@Numer_TR_z_opisu@@", _TrwaleNag.Rows(0)("TrN_Opis").ToString.Trim.Replace("Do TR:  ", ""))
 
                 _config_pocz = InStr(_Tresc, "@@SQL")
                 _config_koniec = InStr(_Tresc, "SQL@@")
@@ -227,15 +227,15 @@ Module Module1
 
                     ' eMail Do: 
                     _Adresat = _Szablon.Rows(0).Item("JK_OPT_Email_Szablony_Do")
-                    _Adresat = _Adresat.Replace("@@SrZ_SrZId@@", _SerwisZlecenia.Rows(0)("SrZ_SrZId"))
-                    _Adresat = _Adresat.Replace("@@SrZ_NumerPelny@@", _SerwisZlecenia.Rows(0)("SrZ_NumerPelny"))
-                    _Adresat = _Adresat.Replace("@@Podmiot_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod"))
-                    _Adresat = _Adresat.Replace("@@Odbiorca_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod1"))
-                    _Adresat = _Adresat.Replace("@@Podmiot_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa1"))
-                    _Adresat = _Adresat.Replace("@@Odbiorca_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa11"))
-                    _Adresat = _Adresat.Replace("@@Podmiot_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email"))
-                    _Adresat = _Adresat.Replace("@@Odbiorca_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email1"))
-                    _Adresat = _Adresat.Replace("@@SrZ_OdbEmail@@", _SerwisZlecenia.Rows(0)("SrZ_OdbEmail"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@SrZ_SrZId@@", _SerwisZlecenia.Rows(0)("SrZ_SrZId"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@SrZ_NumerPelny@@", _SerwisZlecenia.Rows(0)("SrZ_NumerPelny"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@Podmiot_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@Odbiorca_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod1"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@Podmiot_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa1"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@Odbiorca_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa11"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@Podmiot_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@Odbiorca_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email1"))
+                    _Adresat = Wstaw_Wartosc(_Adresat, "@@SrZ_OdbEmail@@", _SerwisZlecenia.Rows(0)("SrZ_OdbEmail"))
 
                     _config_pocz = InStr(_Adresat, "@@SQL")
                     _config_koniec = InStr(_Adresat, "SQL@@")
@@ -252,20 +252,20 @@ Module Module1
                     ' Temat
 
                     _Temat = _Szablon.Rows(0).Item("JK_OPT_Email_Szablony_Temat")
-                    _Temat = _Temat.Replace("@@SrZ_SrZId@@", _SerwisZlecenia.Rows(0)("SrZ_SrZId"))
-                    _Temat = _Temat.Replace("@@SrZ_NumerPelny@@", _SerwisZlecenia.Rows(0)("SrZ_NumerPelny"))
-                    _Temat = _Temat.Replace("@@Podmiot_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod"))
-                    _Temat = _Temat.Replace("@@Odbiorca_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod1"))
-                    _Temat = _Temat.Replace("@@Podmiot_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa1"))
-                    _Temat = _Temat.Replace("@@Odbiorca_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa11"))
-                    _Temat = _Temat.Replace("@@Podmiot_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email"))
-                    _Temat = _Temat.Replace("@@Odbiorca_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email1"))
-                    _Temat = _Temat.Replace("@@SrZ_OdbEmail@@", _SerwisZlecenia.Rows(0)("SrZ_OdbEmail"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@SrZ_SrZId@@", _SerwisZlecenia.Rows(0)("SrZ_SrZId"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@SrZ_NumerPelny@@", _SerwisZlecenia.Rows(0)("SrZ_NumerPelny"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Podmiot_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Odbiorca_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod1"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Podmiot_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa1"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Odbiorca_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa11"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Podmiot_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@Odbiorca_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email1"))
+                    _Temat = Wstaw_Wartosc(_Temat, "@@SrZ_OdbEmail@@", _SerwisZlecenia.Rows(0)("SrZ_OdbEmail"))
 
                     If InStr(_SerwisZlecenia.Rows(0)("SrZ_Opis"), vbCr) > 0 Then
-                        _Temat = _Temat.Replace("@@Opis_Dokumentu_1_Linia@@", Mid(_SerwisZlecenia.Rows(0)("SrZ_Opis"), 1, InStr(_SerwisZlecenia.Rows(0)("SrZ_Opis"), vbCr) - 1))
+                        _Temat = Wstaw_Wartosc(_Temat, "@@Opis_Dokumentu_1_Linia@@", Mid(_SerwisZlecenia.Rows(0)("SrZ_Opis"), 1, InStr(_SerwisZlecenia.Rows(0)("SrZ_Opis"), vbCr) - 1))
                     Else
-                        _Temat = _Temat.Replace("@@Opis_Dokumentu_1_Linia@@", _SerwisZlecenia.Rows(0)("SrZ_Opis"))
+                        _Temat = Wstaw_Wartosc(_Temat, "@@Opis_Dokumentu_1_Linia@@", _SerwisZlecenia.Rows(0)("SrZ_Opis"))
                     End If
 
 
@@ -339,18 +339,18 @@ Module Module1
                     Next
 
 
-                    _Tresc = _Tresc.Replace("@@SrZ_SrZId@@", _SerwisZlecenia.Rows(0)("SrZ_SrZId"))
-                    _Tresc = _Tresc.Replace("@@SrZ_NumerPelny@@", _SerwisZlecenia.Rows(0)("SrZ_NumerPelny"))
-                    _Tresc = _Tresc.Replace("@@Podmiot_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod"))
-                    _Tresc = _Tresc.Replace("@@Odbiorca_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod1"))
-                    _Tresc = _Tresc.Replace("@@Podmiot_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa1"))
-                    _Tresc = _Tresc.Replace("@@Odbiorca_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa11"))
-                    _Tresc = _Tresc.Replace("@@Operator_Nazwisko@@", _Operatorzy_.Rows(0)("Ope_Nazwisko"))
-                    _Tresc = _Tresc.Replace("@@Operator_Email@@", _Operatorzy_.Rows(0)("Ope_Email"))
-                    _Tresc = _Tresc.Replace("@@Operator_Telefon@@", _Operatorzy_.Rows(0)("Ope_Telefon"))
-                    _Tresc = _Tresc.Replace("@@Podmiot_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email"))
-                    _Tresc = _Tresc.Replace("@@Odbiorca_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email1"))
-                    _Tresc = _Tresc.Replace("@@SrZ_OdbEmail@@", _SerwisZlecenia.Rows(0)("SrZ_OdbEmail"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@SrZ_SrZId@@", _SerwisZlecenia.Rows(0)("SrZ_SrZId"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@SrZ_NumerPelny@@", _SerwisZlecenia.Rows(0)("SrZ_NumerPelny"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Podmiot_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Odbiorca_Kod@@", _SerwisZlecenia.Rows(0)("Knt_Kod1"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Podmiot_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa1"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Odbiorca_Nazwa1@@", _SerwisZlecenia.Rows(0)("Knt_Nazwa11"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Operator_Nazwisko@@", _Operatorzy_.Rows(0)("Ope_Nazwisko"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Operator_Email@@", _Operatorzy_.Rows(0)("Ope_Email"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Operator_Telefon@@", _Operatorzy_.Rows(0)("Ope_Telefon"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Podmiot_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@Odbiorca_Email@@", _SerwisZlecenia.Rows(0)("Knt_Email1"))
+                    _Tresc = Wstaw_Wartosc(_Tresc, "@@SrZ_OdbEmail@@", _SerwisZlecenia.Rows(0)("SrZ_OdbEmail"))
 
 
                     _config_pocz = InStr(_Tresc, "@@SQL")
@@ -381,6 +381,14 @@ Module Module1
         End Try
 
     End Sub
+
+    Private Function Wstaw_Wartosc(ByVal _Tekst As String, ByVal _Pole As String, ByVal _Wartosc As Object) As String
+        ' Między @@SQL i SQL@@ wartość trafia do zapytania jako tekst literału SQL (SQL_Tekst)
+        Dim _pocz As Integer = InStr(_Tekst, "@@SQL")
+        Dim _koniec As Integer = InStr(_Tekst, "SQL@@")
+        If _pocz > 0 And _koniec > 0 Then Return Mid(_Tekst, 1, _pocz + 4).Replace(_Pole, _Wartosc) & Mid(_Tekst, _pocz + 5, _koniec - _pocz - 5).Replace(_Pole, SQL_Tekst(_Wartosc)) & Mid(_Tekst, _koniec).Replace(_Pole, _Wartosc)
+        Return _Tekst.Replace(_Pole, _Wartosc)
+    End Function
 
     Private Function SQL_Tekst(ByVal _Wartosc As Object) As String
         ' Wartość wstawiana do zapytania jako tekst literału SQL

@@ -28,8 +28,9 @@ Public Class WysylkaTesty
         Od_Nowa("Dodatkowo wysyłaj na adres DW", "dw@localhost")
         Dim okno = Uruchom()
         Dokument_Handlowy(12, 320)
+        Wykonaj("update cdn.kontrahenci set knt_nazwa1 = 'Płatnik O''Brien' where knt_kntid = 1")
         Dim glowny As Integer = Szablon(1, "@@Odbiorca_Email@@", "Faktura @@TrN_NumerPelny@@ (@@Opis_Dokumentu_1_Linia@@) @@SQLselect 'a' + 'b'SQL@@",
-                                       "<p>@@Platnik_Nazwa1@@, @@Odbiorca_Kod@@, @@Operator_Nazwisko@@ @@Operator_Telefon@@</p><ul>@@ZALEZNY0@@</ul>")
+                                       "<p>@@Platnik_Nazwa1@@, @@Odbiorca_Kod@@, @@Operator_Nazwisko@@ @@Operator_Telefon@@</p><ul>@@ZALEZNY0@@</ul>@@SQLselect knt_kod from cdn.kontrahenci where knt_nazwa1 = '@@Platnik_Nazwa1@@'SQL@@")
         Dim zalezny As Integer = Szablon(-1, "", "", "<li>@@poz@@ @@ile@@</li>", glowny, "select k as ""poz"", @@TrN_TrNID@@ as ""ile"" from (values ('A'), ('B')) t(k) where '@@Platnik_Kod@@' = 'PLAT'")
         Wykonaj("update jk_opt_email_szablony set jk_opt_email_szablony_wiadomosc = replace(jk_opt_email_szablony_wiadomosc, 'ZALEZNY0', 'ZALEZNY' || @p0) where jk_opt_email_szablony_id = @p1", zalezny, glowny)
         For Each plik As String In {"12.pdf", "12_a.pdf", "120.pdf"}
@@ -45,7 +46,7 @@ Public Class WysylkaTesty
         Assert.Equal({KONTO, "dw@localhost"}, mail.Cc.Mailboxes.Select(Function(m) m.Address))
         Assert.Equal("operator@localhost", mail.From.Mailboxes.Single.Address)
         Assert.Equal("Wersja DEMO!!! Faktura FS/12/2026 (Do TR:  TR/7) ab", mail.Subject)
-        Assert.Equal("<p>Płatnik SA, ODB, Kowalski 123-456</p><ul><li>A 12</li><li>B 12</li></ul>", mail.HtmlBody.TrimEnd)
+        Assert.Equal("<p>Płatnik O'Brien, ODB, Kowalski 123-456</p><ul><li>A 12</li><li>B 12</li></ul>PLAT", mail.HtmlBody.TrimEnd)
         Assert.Equal({"12.pdf", "12_a.pdf"}, Zalaczniki(mail))
         Dim rekord As DataRow = Wiersz("select * from jk_opt_email where jk_opt_email_id = @p0", id)
         Assert.Equal({True, True}, {rekord("jk_opt_email_zakonczony"), rekord("jk_opt_email_poprawnie")})
@@ -59,16 +60,17 @@ Public Class WysylkaTesty
         Od_Nowa()
         Dim okno = Uruchom()
         Dokument_Handlowy(1, 320)
+        Wykonaj("update cdn.kontrahenci set knt_nazwa1 = 'Podmiot O''Neil' where knt_kntid = 2")
         Wykonaj("insert into cdn.srszlecenia values (31, 'SRW/31/2026', 2, 3, 5, 'serwis@firma.pl', 'Naprawa drukarki')")
         File.WriteAllText(Path.Combine(Folder, "31.pdf"), "zlecenie")
-        Dim id As Integer = Zadanie(2, 31, Szablon(2, "@@SrZ_OdbEmail@@", "Zlecenie @@SrZ_NumerPelny@@: @@Opis_Dokumentu_1_Linia@@", "@@Podmiot_Nazwa1@@ / @@Odbiorca_Email@@ / @@SQLselect count(*) from cdn.srszlecenia where srz_srzid = @@SrZ_SrZId@@SQL@@"))
+        Dim id As Integer = Zadanie(2, 31, Szablon(2, "@@SrZ_OdbEmail@@", "Zlecenie @@SrZ_NumerPelny@@: @@Opis_Dokumentu_1_Linia@@", "@@Podmiot_Nazwa1@@ / @@Odbiorca_Email@@ / @@SQLselect count(*) from cdn.srszlecenia, cdn.kontrahenci where srz_srzid = @@SrZ_SrZId@@ and knt_nazwa1 = '@@Podmiot_Nazwa1@@'SQL@@"))
 
         Wyslij(okno)
         Zamknij(okno)
 
         Dim mail As MimeMessage = Maile().Single
         Assert.Equal("Wersja DEMO!!! Zlecenie SRW/31/2026: Naprawa drukarki", mail.Subject)
-        Assert.Equal("Podmiot SA / odbiorca@firma.pl / 1", mail.HtmlBody.TrimEnd)
+        Assert.Equal("Podmiot O'Neil / odbiorca@firma.pl / 1", mail.HtmlBody.TrimEnd)
         Assert.Equal({"31.pdf"}, Zalaczniki(mail))
         Dim rekord As DataRow = Wiersz("select * from jk_opt_email where jk_opt_email_id = @p0", id)
         Assert.Equal("Wersja DEMO!!! Wysłano.", rekord("jk_opt_email_rezultat"))
