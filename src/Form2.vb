@@ -27,7 +27,7 @@ Public Class Form2
         TextBox_Wiadomosc.Text = DB.Rows(0).Item("JK_OPT_Email_Szablony_Wiadomosc")
         TextBox_DO.Text = DB.Rows(0).Item("JK_OPT_Email_Szablony_Do")
         WebBrowser1.DocumentText = DB.Rows(0).Item("JK_OPT_Email_Szablony_Wiadomosc")
-        ListBox1.Items.AddRange(DB.Rows(0).Item("JK_OPT_Email_Szablony_Wiadomosc").ToString.Split("#"))
+        ListBox1.Items.AddRange(DB.Rows(0).Item("JK_OPT_Email_Szablony_Wydruki").ToString.Split(New Char() {"#"c}, StringSplitOptions.RemoveEmptyEntries))
 
     End Sub
 
@@ -62,8 +62,8 @@ Public Class Form2
                 ' These values must follow the column order in the next call. ParentID -1 marks a
                 ' main template and its SQL query is empty. Quotes are doubled inside N''
                 ' literals, so O'Brien becomes O''Brien.
-                parent = "  N'" & TextBox_DO.Text.Trim.Replace("'", "''") & "',-1,N''," & (ComboBox_Typ.SelectedIndex + 1) & ",N'" & TextBox_Nazwa.Text.Trim.Replace("'", "''") & "',N'" & TextBox_Temat.Text.Replace("'", "''") & "',N'" & TextBox_Wiadomosc.Text.Trim.Replace("'", "''") & "'"
-                Dim ID As Integer = Tabela_Insert("JK_OPT_Email_Szablony", " JK_OPT_Email_Szablony_Do, JK_OPT_Email_Szablony_ParentID, JK_OPT_Email_Szablony_ZapytanieSQL, JK_OPT_Email_Szablony_TypDokumentu, JK_OPT_Email_Szablony_Nazwa, JK_OPT_Email_Szablony_Temat, JK_OPT_Email_Szablony_Wiadomosc", parent, "JK_OPT_Email_Szablony_ID", "JK_OPT_Email_Szablony_ID", False, Nothing)
+                parent = "  N'" & TextBox_DO.Text.Trim.Replace("'", "''") & "',-1,N''," & (ComboBox_Typ.SelectedIndex + 1) & ",N'" & TextBox_Nazwa.Text.Trim.Replace("'", "''") & "',N'" & TextBox_Temat.Text.Replace("'", "''") & "',N'" & TextBox_Wiadomosc.Text.Trim.Replace("'", "''") & "',N'" & Wydruki.Replace("'", "''") & "'"
+                Dim ID As Integer = Tabela_Insert("JK_OPT_Email_Szablony", " JK_OPT_Email_Szablony_Do, JK_OPT_Email_Szablony_ParentID, JK_OPT_Email_Szablony_ZapytanieSQL, JK_OPT_Email_Szablony_TypDokumentu, JK_OPT_Email_Szablony_Nazwa, JK_OPT_Email_Szablony_Temat, JK_OPT_Email_Szablony_Wiadomosc, JK_OPT_Email_Szablony_Wydruki", parent, "JK_OPT_Email_Szablony_ID", "JK_OPT_Email_Szablony_ID", False, Nothing)
                 ' Keeping the new ID makes the next click take the update branch instead of
                 ' inserting a second row.
                 _ID_Szablonu = ID
@@ -88,6 +88,7 @@ Public Class Form2
 "  JK_OPT_Email_Szablony_Do = N'" & TextBox_DO.Text.Trim.Replace("'", "''") & "', JK_OPT_Email_Szablony_TypDokumentu = " & (ComboBox_Typ.SelectedIndex + 1) & "," & _
 " JK_OPT_Email_Szablony_Nazwa = N'" & TextBox_Nazwa.Text.Trim.Replace("'", "''") & "'," & _
 " JK_OPT_Email_Szablony_Temat = N'" & TextBox_Temat.Text.Trim.Replace("'", "''") & "'," & _
+" JK_OPT_Email_Szablony_Wydruki = N'" & Wydruki.Replace("'", "''") & "'," & _
 " JK_OPT_Email_Szablony_Wiadomosc = N'" & TextBox_Wiadomosc.Text.Trim.Replace("'", "''") & "'  where JK_OPT_Email_Szablony_ID = " & _ID_Szablonu, False, Nothing)
 
         End If
@@ -210,9 +211,10 @@ Public Class Form2
 
             Tabela_WykonajPolecenie("Update JK_OPT_Email_Szablony set JK_OPT_Email_Szablony_ZapytanieSQL = N'" & TextBox_ZapytanieSQL.Text.Trim.Replace("'", "''") & "',   JK_OPT_Email_Szablony_Nazwa = N'" & TextBox_Nazwa_Zalezny.Text.Trim.Replace("'", "''") & "',  JK_OPT_Email_Szablony_Wiadomosc =N'" & TextBox_Wiadomosc.Text.Trim.Replace("'", "''") & "' where JK_OPT_Email_Szablony_ID = " & ComboBox2.SelectedValue, False, Nothing)
 
+            Dim _ID_Zaleznego As Object = ComboBox2.SelectedValue
             Dim DB As DataTable = Tabela_Select("*, '[' + cast(JK_OPT_Email_Szablony_ID as nvarchar) + '] ' + JK_OPT_Email_Szablony_Nazwa as nazwa", "JK_OPT_Email_Szablony", "JK_OPT_Email_Szablony_ParentID = " & _ID_Szablonu, "", False, Nothing)
             ComboBox2.DataSource = DB
-            ComboBox2.SelectedIndex = ComboBox2.Items.Count - 1
+            ComboBox2.SelectedValue = _ID_Zaleznego
 
 
         Else

@@ -111,7 +111,7 @@ Public Class SzablonyTesty
     ' The printout list's controls are hidden and disabled in the designer; their handlers run as
     ' the buttons' clicks raise them.
     <Fact>
-    Public Sub Lista_wydrukow_odrzuca_zero_i_powtorki_a_usuwa_zaznaczony()
+    Public Sub Lista_wydrukow_odrzuca_zero_i_powtorki_usuwa_zaznaczony_i_zapisuje_sie_z_szablonem()
         Od_Nowa()
         Zamknij(Uruchom())
         Dim okno = Edytor(-1)
@@ -131,10 +131,28 @@ Public Class SzablonyTesty
         Assert.Equal(2, komunikaty.Count)
         Assert.Contains("Musisz podać ID wydruku!", komunikaty(0))
         Assert.Contains("Taki wydruj już jest dodany!", komunikaty(1))
+        okno.TextBox_Nazwa.Text = "Wydruki"
+        okno.TextBox_Wiadomosc.Text = "<b style=""color:#f00"">Faktura</b>"
+        okno.Button_Zapisz.PerformClick()
         okno.ListBox1.SelectedIndex = 0
         Assert.Equal({5D, 1D}, {okno.NumericUpDown_ID_Wydruku.Value, If(okno.CheckBox_Wydruk_Standardowy.Checked, 1D, 0D)})
         Zdarzenie(okno.Button_Usun_Wydruk, "OnClick", EventArgs.Empty)
         Assert.Equal({"[Użytkownika] 5"}, okno.ListBox1.Items.Cast(Of String))
         okno.Close()
+
+        ' Saved with the template: the insert above, then an update.
+        Dim zapisane = Function() As String()
+                           Dim ponownie = Edytor(okno._ID_Szablonu)
+                           Dim wydruki As String() = ponownie.ListBox1.Items.Cast(Of String).ToArray
+                           ponownie.Close()
+                           Return wydruki
+                       End Function
+        Assert.Equal({"[Standardowy] 5", "[Użytkownika] 5"}, zapisane())
+        okno = Edytor(okno._ID_Szablonu)
+        okno.ListBox1.SelectedIndex = 1
+        Zdarzenie(okno.Button_Usun_Wydruk, "OnClick", EventArgs.Empty)
+        okno.Button_Zapisz.PerformClick()
+        okno.Close()
+        Assert.Equal({"[Standardowy] 5"}, zapisane())
     End Sub
 End Class
