@@ -169,7 +169,7 @@ Public Class Form1
             If DGV_Elem.Rows(e.RowIndex).Cells("DGV_JK_OPT_Email_Zakonczony").Value = 0 Then
                 Tabela_WykonajPolecenie("update JK_OPT_Email set " & _
                     "JK_OPT_Email_Koniec = '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "' " & _
-                    ", JK_OPT_Email_Rezultat = '" & "zadanie usunięte" & "'" & _
+                    ", JK_OPT_Email_Rezultat = N'" & "zadanie usunięte" & "'" & _
                     ", JK_OPT_Email_Zakonczony = 1 " & _
                     ", JK_OPT_Email_Poprawnie = 0" & _
                     " where JK_OPT_Email_ID = " & _
@@ -188,6 +188,7 @@ Public Class Form1
     Private Sub DGV_Elem_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV_Elem.CellDoubleClick
         If e.RowIndex >= 0 Then
             Timer_Wykonaj.Enabled = False
+            Timer_Odswiez.Enabled = False
             Dim okno As Form3 = New Form3
             okno.WebBrowser1.DocumentText = DGV_Elem.Rows(e.RowIndex).Cells("DGV_JK_OPT_Email_Wiadomosc").Value
             okno.TextBox_Temat.Text = DGV_Elem.Rows(e.RowIndex).Cells("DGV_JK_OPT_Email_Temat").Value
@@ -216,7 +217,9 @@ Public Class Form1
                     Button_Odswiez_Click(sender, e)
                 End If
             End If
+            okno.Dispose()
             Timer_Wykonaj.Enabled = True
+            Timer_Odswiez.Enabled = True
         End If
     End Sub
 
@@ -242,6 +245,7 @@ Public Class Form1
         Dim reader As StreamReader = New StreamReader(JK_LastChar(My.Application.Info.DirectoryPath, "\") & "sql.txt")
         Dim sret As String = ""
         sret = reader.ReadToEnd
+        reader.Close()
         zapTXT = ""
         ' The script from sql.txt runs only when table dbo.JK_OPT_Email does not exist yet, so it
         ' must be valid inside a begin/end block. A missing file throws from the StreamReader
@@ -255,6 +259,7 @@ Public Class Form1
 
     Private Sub sprawdz_trigger()
         Dim reader As StreamReader = New StreamReader(JK_LastChar(My.Application.Info.DirectoryPath, "\") & "sql.txt")
+        reader.Close()
     End Sub
 
     Private Sub JK_Konfiguracja()
@@ -263,6 +268,7 @@ Public Class Form1
         CheckBox_Automat.Checked = False
         Dim okno As Form20 = New Form20
         okno.ShowDialog()
+        okno.Dispose()
     End Sub
 
     Private Sub WyslijTeraz()

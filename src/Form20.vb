@@ -22,6 +22,7 @@ Public Class Form20
         Forma._ID_Szablonu = -1
 
         Forma.ShowDialog(Me)
+        Forma.Dispose()
 
         Odczytaj_Szablony()
 
@@ -33,6 +34,7 @@ Public Class Form20
         Forma._ID_Szablonu = CInt(Me.ListBox1.SelectedValue)
 
         Forma.ShowDialog(Me)
+        Forma.Dispose()
 
         ' The list reloads whatever the dialog returned, since its result is not checked.
         Odczytaj_Szablony()

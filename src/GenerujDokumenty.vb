@@ -20,7 +20,7 @@ Public Module GenerujDokumenty
             Else
                 ' With no matching template the entry is closed as finished, and the error text is
                 ' stored in its result column.
-                JK_Bibliotekax_4.Module_JK_Tabele.Tabela_WykonajPolecenie("update  JK_OPT_Email set JK_OPT_Email_Zakonczony = 1, JK_OPT_Email_Rezultat = '" _
+                JK_Bibliotekax_4.Module_JK_Tabele.Tabela_WykonajPolecenie("update  JK_OPT_Email set JK_OPT_Email_Zakonczony = 1, JK_OPT_Email_Rezultat = N'" _
                                                                     & IIf(JK_Bibliotekax_4.Module_JK_Licencja._Czy_Wersja_Demo, "Wersja DEMO!!! ", "") _
                                                                     & "Błąd! Brak szablonu o ID = " & pom_row_Email("JK_OPT_Email_SzablonyID") & "', JK_OPT_Email_Koniec = '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "' " _
                                                                     & "where JK_OPT_Email_ID = " & pom_row_Email("JK_OPT_Email_ID"), False, 0)
