@@ -138,7 +138,7 @@ Public Class Form1
         Timer_Odswiez.Enabled = True
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_DoWyslania.CheckedChanged
+    Private Sub RadioButton_DoWyslania_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_DoWyslania.CheckedChanged
         ' Designer code sets RadioButton_DoWyslania.Checked inside InitializeComponent, before
         ' Ustal_Connection runs; this guard keeps that event from querying the database.
         If _load Then Exit Sub
@@ -147,14 +147,14 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_Wyslane.CheckedChanged
+    Private Sub RadioButton_Wyslane_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_Wyslane.CheckedChanged
         If _load Then Exit Sub
         If RadioButton_Wyslane.Checked Then
             Button_Odswiez_Click(sender, e)
         End If
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_ObaTypy.CheckedChanged
+    Private Sub RadioButton_ObaTypy_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_ObaTypy.CheckedChanged
         If _load Then Exit Sub
         If RadioButton_ObaTypy.Checked Then
             Button_Odswiez_Click(sender, e)

@@ -6,7 +6,7 @@ Public Class Form20
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub Form2_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form20_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         SS_Gorny.Visible = True
         Odczytaj_Szablony()
     End Sub

@@ -8,7 +8,7 @@ Public Class Form3
 
   End Sub
 
-  Private Sub Form2_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+  Private Sub Form3_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
     SS_Gorny.Visible = True
   End Sub
 
