@@ -69,7 +69,7 @@ Public Class Form1
         Wysylaj_Komunikaty_O_Bledach_Do = Rejestr_Odczytaj("Wysyłaj komunikaty o błędach do:").ToString.Trim
 
         Kompresowac = Rejestr_Odczytaj("Czy kompresować dokumenty do ZIP <Tak/Nie>").ToString.Trim.ToUpper() = "TAK"
-        HasloKompresjiSQL = CType(Rejestr_Odczytaj("Hasło dla ZIPa - zapytanie SQL"), String)
+        HasloKompresjiSQL = Rejestr_Odczytaj("Hasło dla ZIPa - zapytanie SQL")
         KasujPoKompresji = Rejestr_Odczytaj("Skasuj plik źródłowy po kompresji <Tak/Nie>").ToString.Trim.ToUpper() = "TAK"
         Button_Odswiez_Click(sender, e)
         Timer_Wykonaj.Enabled = True

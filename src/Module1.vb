@@ -128,16 +128,16 @@ Module Module1
 
                         If _sql_prod.Trim <> "" Then
 
-                            Dim _Produkty_daetka As String = ""
+                            Dim _Produkty_tresc As String = ""
 
                             Try
                                 Dim _Produkty As DataTable = Tabela_WykonajPolecenie_ExecuteReader(_sql_prod, False, 0)
 
                                 For Each row_p As DataRow In _Produkty.Rows
 
-                                    _Produkty_daetka = _Produkty_daetka & _Produkt
+                                    _Produkty_tresc = _Produkty_tresc & _Produkt
                                     For Each col As DataColumn In _Produkty.Columns
-                                        _Produkty_daetka = _Produkty_daetka.Replace("@@" & col.ColumnName & "@@", row_p(col.ColumnName))
+                                        _Produkty_tresc = _Produkty_tresc.Replace("@@" & col.ColumnName & "@@", row_p(col.ColumnName))
                                     Next
 
                                 Next
@@ -145,7 +145,7 @@ Module Module1
                                 oo()
                             End Try
 
-                            _Tresc = _Tresc.Replace("@@ZALEZNY" & row("JK_OPT_Email_Szablony_ID") & "@@", _Produkty_daetka)
+                            _Tresc = _Tresc.Replace("@@ZALEZNY" & row("JK_OPT_Email_Szablony_ID") & "@@", _Produkty_tresc)
 
                         Else
 
@@ -309,16 +309,16 @@ Module Module1
 
                             If _sql_prod.Trim <> "" Then
 
-                                Dim _Produkty_daetka As String = ""
+                                Dim _Produkty_tresc As String = ""
 
                                 Try
                                     Dim _Produkty As DataTable = Tabela_WykonajPolecenie_ExecuteReader(_sql_prod, False, 0)
 
                                     For Each row_p As DataRow In _Produkty.Rows
 
-                                        _Produkty_daetka = _Produkty_daetka & _Produkt
+                                        _Produkty_tresc = _Produkty_tresc & _Produkt
                                         For Each col As DataColumn In _Produkty.Columns
-                                            _Produkty_daetka = _Produkty_daetka.Replace("@@" & col.ColumnName & "@@", row_p(col.ColumnName))
+                                            _Produkty_tresc = _Produkty_tresc.Replace("@@" & col.ColumnName & "@@", row_p(col.ColumnName))
                                         Next
 
                                     Next
@@ -326,7 +326,7 @@ Module Module1
                                     oo()
                                 End Try
 
-                                _Tresc = _Tresc.Replace("@@ZALEZNY" & row("JK_OPT_Email_Szablony_ID") & "@@", _Produkty_daetka)
+                                _Tresc = _Tresc.Replace("@@ZALEZNY" & row("JK_OPT_Email_Szablony_ID") & "@@", _Produkty_tresc)
 
                             Else
 
